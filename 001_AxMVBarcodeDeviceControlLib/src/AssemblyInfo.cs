@@ -5,6 +5,46 @@ using System.Windows.Forms;
 
 namespace AxMVBarcodeDeviceControlLib
 {
+    public class _DMVBarcodeDeviceControlEvents_TCP_Received_DM_CodeEvent
+    {
+        public string code;
+
+        public _DMVBarcodeDeviceControlEvents_TCP_Received_DM_CodeEvent(string code)
+        {
+            this.code = code;
+        }
+    }
+
+    public class _DMVBarcodeDeviceControlEvents_TCP_Received_Linear_CodeEvent
+    {
+        public string code;
+
+        public _DMVBarcodeDeviceControlEvents_TCP_Received_Linear_CodeEvent(string code)
+        {
+            this.code = code;
+        }
+    }
+
+    public class _DMVBarcodeDeviceControlEvents_COM_Received_DM_CodeEvent
+    {
+        public string code;
+
+        public _DMVBarcodeDeviceControlEvents_COM_Received_DM_CodeEvent(string code)
+        {
+            this.code = code;
+        }
+    }
+
+    public class _DMVBarcodeDeviceControlEvents_COM_Received_Linear_CodeEvent
+    {
+        public string code;
+
+        public _DMVBarcodeDeviceControlEvents_COM_Received_Linear_CodeEvent(string code)
+        {
+            this.code = code;
+        }
+    }
+
     public class _DMVBarcodeDeviceControlEvents_COM_Received_Debug_MessageEvent
     {
         public string message;

@@ -422,6 +422,50 @@ namespace MVBarcodeDeviceControlLib
     public delegate void _DMVBarcodeDeviceControlEvents_TCP_Received_Shutdown_NotificationEventHandler();
     
     /// <summary>
+    /// MVBarcodeDeviceControl: the coclass interface
+    /// </summary>
+    [ComImport]
+    [Guid("2C9067C2-0377-4307-8DE4-7FA5D6B4636E")]
+    [CoClass(typeof(MVBarcodeDeviceControlClass))]
+    public interface MVBarcodeDeviceControl : _DMVBarcodeDeviceControl, _DMVBarcodeDeviceControlEvents_Event
+    {
+    }
+
+    /// <summary>
+    /// _DMVBarcodeDeviceControlEvents_Event
+    /// </summary>
+    [ComEventInterface(typeof(_DMVBarcodeDeviceControlEvents), typeof(_DMVBarcodeDeviceControlEvents_EventProvider))]
+    [ComVisible(false)]
+    public interface _DMVBarcodeDeviceControlEvents_Event
+    {
+        event _DMVBarcodeDeviceControlEvents_TCP_Received_DM_CodeEventHandler TCP_Received_DM_Code;
+
+        event _DMVBarcodeDeviceControlEvents_TCP_Client_ConnectedEventHandler TCP_Client_Connected;
+
+        event _DMVBarcodeDeviceControlEvents_TCP_Client_DisconnectedEventHandler TCP_Client_Disconnected;
+
+        event _DMVBarcodeDeviceControlEvents_TCP_Received_Linear_CodeEventHandler TCP_Received_Linear_Code;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Client_ConnectedEventHandler COM_Client_Connected;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Client_DisconnectedEventHandler COM_Client_Disconnected;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Received_DM_CodeEventHandler COM_Received_DM_Code;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Received_Linear_CodeEventHandler COM_Received_Linear_Code;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Received_Device_InfoEventHandler COM_Received_Device_Info;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Received_Debug_MessageEventHandler COM_Received_Debug_Message;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Received_Result_MessageEventHandler COM_Received_Result_Message;
+
+        event _DMVBarcodeDeviceControlEvents_TCP_Received_Shutdown_NotificationEventHandler TCP_Received_Shutdown_Notification;
+
+        event _DMVBarcodeDeviceControlEvents_COM_Received_DeviceReady_NotificationEventHandler COM_Received_DeviceReady_Notification;
+    }
+
+    /// <summary>
     /// MVBarcodeDeviceControlClass
     /// </summary>
     [Guid("4F6A152B-5943-4C50-97FC-1D31A27C5540")]
@@ -571,5 +615,31 @@ namespace MVBarcodeDeviceControlLib
         [DispId(61)]
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern int GetLastError();
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_TCP_Received_DM_CodeEventHandler TCP_Received_DM_Code;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_TCP_Client_ConnectedEventHandler TCP_Client_Connected;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_TCP_Client_DisconnectedEventHandler TCP_Client_Disconnected;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_TCP_Received_Linear_CodeEventHandler TCP_Received_Linear_Code;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Client_ConnectedEventHandler COM_Client_Connected;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Client_DisconnectedEventHandler COM_Client_Disconnected;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Received_DM_CodeEventHandler COM_Received_DM_Code;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Received_Linear_CodeEventHandler COM_Received_Linear_Code;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Received_Device_InfoEventHandler COM_Received_Device_Info;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Received_Debug_MessageEventHandler COM_Received_Debug_Message;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Received_Result_MessageEventHandler COM_Received_Result_Message;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_TCP_Received_Shutdown_NotificationEventHandler TCP_Received_Shutdown_Notification;
+        
+        public virtual extern event _DMVBarcodeDeviceControlEvents_COM_Received_DeviceReady_NotificationEventHandler COM_Received_DeviceReady_Notification;
     }
 }
