@@ -110,256 +110,154 @@ namespace AxMVBarcodeDeviceControlLib
             base.Dispose(disposing);
         }
 
-        public virtual void WLAN_Restart()
+        /// <summary>The device control, for the method named; without one, that method cannot run.</summary>
+        private MVBarcodeDeviceControlLib._DMVBarcodeDeviceControl Ocx(string name)
         {
             if (this.ocx == null)
             {
-                throw new AxHost.InvalidActiveXStateException("WLAN_Restart", AxHost.ActiveXInvokeKind.MethodInvoke);
+                throw new AxHost.InvalidActiveXStateException(name, AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            this.ocx.WLAN_Restart();
+            return this.ocx;
+        }
+
+        public virtual void WLAN_Restart()
+        {
+            this.Ocx("WLAN_Restart").WLAN_Restart();
         }
 
         public virtual int WLAN_GetNumberSecurityModes()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("WLAN_GetNumberSecurityModes", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.WLAN_GetNumberSecurityModes();
+            return this.Ocx("WLAN_GetNumberSecurityModes").WLAN_GetNumberSecurityModes();
         }
 
         public virtual string WLAN_GetSecurityModeDescription(int Index)
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("WLAN_GetSecurityModeDescription", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.WLAN_GetSecurityModeDescription(Index);
+            return this.Ocx("WLAN_GetSecurityModeDescription").WLAN_GetSecurityModeDescription(Index);
         }
 
         public virtual void Factory_Default()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("Factory_Default", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            this.ocx.Factory_Default();
+            this.Ocx("Factory_Default").Factory_Default();
         }
 
         public virtual int RequestWLANStats()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("RequestWLANStats", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.RequestWLANStats();
+            return this.Ocx("RequestWLANStats").RequestWLANStats();
         }
 
         public virtual int RequestIPStats()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("RequestIPStats", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.RequestIPStats();
+            return this.Ocx("RequestIPStats").RequestIPStats();
         }
 
         public virtual int RequestMACAddress()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("RequestMACAddress", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.RequestMACAddress();
+            return this.Ocx("RequestMACAddress").RequestMACAddress();
         }
 
         public virtual int GetNumDevices()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetNumDevices", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetNumDevices();
+            return this.Ocx("GetNumDevices").GetNumDevices();
         }
 
         public virtual int GetDeviceInfo(int Index, ref string Description)
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetDeviceInfo", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetDeviceInfo(Index, ref Description);
+            return this.Ocx("GetDeviceInfo").GetDeviceInfo(Index, ref Description);
         }
 
         public virtual string GetSetupIpAdress()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupIpAdress", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupIpAdress();
+            return this.Ocx("GetSetupIpAdress").GetSetupIpAdress();
         }
 
         public virtual string GetSetupSubnetMask()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupSubnetMask", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupSubnetMask();
+            return this.Ocx("GetSetupSubnetMask").GetSetupSubnetMask();
         }
 
         public virtual string GetSetupGateway()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupGateway", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupGateway();
+            return this.Ocx("GetSetupGateway").GetSetupGateway();
         }
 
         public virtual string GetSetupDnsServer()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupDnsServer", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupDnsServer();
+            return this.Ocx("GetSetupDnsServer").GetSetupDnsServer();
         }
 
         public virtual string GetSetupWlanSSID()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupWlanSSID", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupWlanSSID();
+            return this.Ocx("GetSetupWlanSSID").GetSetupWlanSSID();
         }
 
         public virtual string GetSetupWlanWepKey()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupWlanWepKey", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupWlanWepKey();
+            return this.Ocx("GetSetupWlanWepKey").GetSetupWlanWepKey();
         }
 
         public virtual string GetSetupWlanWpaPassphrase()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupWlanWpaPassphrase", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupWlanWpaPassphrase();
+            return this.Ocx("GetSetupWlanWpaPassphrase").GetSetupWlanWpaPassphrase();
         }
 
         public virtual string GetSetupWlanWpaPrimaryMasterKey()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupWlanWpaPrimaryMasterKey", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupWlanWpaPrimaryMasterKey();
+            return this.Ocx("GetSetupWlanWpaPrimaryMasterKey").GetSetupWlanWpaPrimaryMasterKey();
         }
 
         public virtual int GetSetupWlanMode()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupWlanMode", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupWlanMode();
+            return this.Ocx("GetSetupWlanMode").GetSetupWlanMode();
         }
 
         public virtual int GetSetupWlanEncryption()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupWlanEncryption", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupWlanEncryption();
+            return this.Ocx("GetSetupWlanEncryption").GetSetupWlanEncryption();
         }
 
         public virtual string GetSetupServerIp()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupServerIp", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupServerIp();
+            return this.Ocx("GetSetupServerIp").GetSetupServerIp();
         }
 
         public virtual int GetSetupServerPort()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupServerPort", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupServerPort();
+            return this.Ocx("GetSetupServerPort").GetSetupServerPort();
         }
 
         public virtual bool GetSetupWlanDHCP()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupWlanDHCP", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupWlanDHCP();
+            return this.Ocx("GetSetupWlanDHCP").GetSetupWlanDHCP();
         }
 
         public virtual int GetSetupDeviceMode()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSetupDeviceMode", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSetupDeviceMode();
+            return this.Ocx("GetSetupDeviceMode").GetSetupDeviceMode();
         }
 
         public virtual string GetWlanModeDescription(int Mode)
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetWlanModeDescription", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetWlanModeDescription(Mode);
+            return this.Ocx("GetWlanModeDescription").GetWlanModeDescription(Mode);
         }
 
         public virtual string GetWlanEncryptionDescription(int Encryption)
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetWlanEncryptionDescription", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetWlanEncryptionDescription(Encryption);
+            return this.Ocx("GetWlanEncryptionDescription").GetWlanEncryptionDescription(Encryption);
         }
 
         public virtual string GetSocketStateDescription(int State)
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetSocketStateDescription", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetSocketStateDescription(State);
+            return this.Ocx("GetSocketStateDescription").GetSocketStateDescription(State);
         }
 
         public virtual int RequestDeviceStats()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("RequestDeviceStats", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.RequestDeviceStats();
+            return this.Ocx("RequestDeviceStats").RequestDeviceStats();
         }
 
         public virtual int GetLastError()
         {
-            if (this.ocx == null)
-            {
-                throw new AxHost.InvalidActiveXStateException("GetLastError", AxHost.ActiveXInvokeKind.MethodInvoke);
-            }
-            return this.ocx.GetLastError();
+            return this.Ocx("GetLastError").GetLastError();
         }
 
         internal void RaiseOnTCP_Received_DM_Code(object sender, _DMVBarcodeDeviceControlEvents_TCP_Received_DM_CodeEvent e)
