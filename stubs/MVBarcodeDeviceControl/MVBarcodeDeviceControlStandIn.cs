@@ -37,7 +37,8 @@ namespace MVBarcodeDeviceControlStub
         /// <summary>The instance that raises the readers' events.</summary>
         private static volatile MVBarcodeDeviceControlStandIn newest;
 
-        private readonly SynchronizationContext context = SynchronizationContext.Current ?? new SynchronizationContext();
+        /// <summary>Where the events are raised: the creator's context, or the reader's own thread when it has none.</summary>
+        private readonly SynchronizationContext context = SynchronizationContext.Current;
 
         private readonly Dictionary<int, _DMVBarcodeDeviceControlEvents> sinks = new Dictionary<int, _DMVBarcodeDeviceControlEvents>();
 
@@ -117,9 +118,10 @@ namespace MVBarcodeDeviceControlStub
             {
                 return;
             }
+            Dictionary<string, string> pairs = null;
             if (name == "COM_Received_Device_Info")
             {
-                Dictionary<string, string> pairs = new Dictionary<string, string>();
+                pairs = new Dictionary<string, string>();
                 foreach (string pair in text.Split(';'))
                 {
                     int equals = pair.IndexOf('=');
@@ -128,11 +130,15 @@ namespace MVBarcodeDeviceControlStub
                         pairs[pair.Substring(0, equals).Trim()] = pair.Substring(equals + 1).Trim();
                     }
                 }
-                this.setup = pairs;
             }
             object[] arguments = method.GetParameters().Length == 0 ? null : new object[] { text };
-            this.context.Post(delegate
+            SendOrPostCallback raise = delegate
             {
+                // The setup is stored as its event is raised, so each event's handlers read its own.
+                if (pairs != null)
+                {
+                    this.setup = pairs;
+                }
                 List<_DMVBarcodeDeviceControlEvents> targets;
                 lock (this.sinks)
                 {
@@ -142,7 +148,15 @@ namespace MVBarcodeDeviceControlStub
                 {
                     method.Invoke(sink, arguments);
                 }
-            }, null);
+            };
+            if (this.context == null)
+            {
+                raise(null);
+            }
+            else
+            {
+                this.context.Post(raise, null);
+            }
         }
 
         /// <summary>Writes the command as a line to every linked reader; 1 when none is linked.</summary>

@@ -15,13 +15,14 @@ Public Class FrmMainTests
     End Sub
 
     <Fact>
-    Public Sub DeviceInfoShowsTheSetupAndNoKey()
+    Public Sub EachDeviceInfoShowsItsOwnSetupAndNoKey()
         Using form = ReaderLink.CreateForm(), reader As New ReaderLink()
             Dim log = ReaderLink.LogOf(form)
             reader.Send("COM_Received_Device_Info IpAdress=192.0.2.10;SubnetMask=255.255.255.0;Gateway=192.0.2.1;DnsServer=192.0.2.53;" &
                         "ServerIp=192.0.2.100;ServerPort=5200;WlanSSID=Warehouse;WlanMode=0;WlanEncryption=3;WlanDHCP=True;DeviceMode=1;" &
                         "WlanWepKey=wep-secret;WlanWpaPassphrase=wpa-secret;WlanWpaPrimaryMasterKey=pmk-secret")
-            ReaderLink.PumpUntil(Function() log.Items.Count = 11)
+            reader.Send("COM_Received_Device_Info IpAdress=192.0.2.20;WlanSSID=Office;WlanMode=1;WlanEncryption=0")
+            ReaderLink.PumpUntil(Function() log.Items.Count = 22)
             Assert.Equal(New Object() {
                 "COM_Received_Device_Info",
                 "  IP address: 192.0.2.10",
@@ -33,7 +34,18 @@ Public Class FrmMainTests
                 "  WLAN mode: Infrastructure",
                 "  WLAN encryption: WPA2",
                 "  DHCP: True",
-                "  Device mode: 1"}, log.Items.Cast(Of Object)().ToArray())
+                "  Device mode: 1",
+                "COM_Received_Device_Info",
+                "  IP address: 192.0.2.20",
+                "  Subnet mask: ",
+                "  Gateway: ",
+                "  DNS server: ",
+                "  Server: :0",
+                "  SSID: Office",
+                "  WLAN mode: Ad hoc",
+                "  WLAN encryption: None",
+                "  DHCP: False",
+                "  Device mode: 0"}, log.Items.Cast(Of Object)().ToArray())
         End Using
     End Sub
 

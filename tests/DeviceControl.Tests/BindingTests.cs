@@ -25,6 +25,21 @@ public class BindingTests
     }
 
     [Fact]
+    public void WithoutAContextCodesReachTheHandlerInTheOrderSent()
+    {
+        MVBarcodeDeviceControl control = Reader.CreateControl(onThisThread: false);
+        List<string> heard = new List<string>();
+        control.TCP_Received_DM_Code += code => { lock (heard) heard.Add(code); };
+        string[] codes = Enumerable.Range(1, 200).Select(number => number.ToString()).ToArray();
+        using (Reader reader = new Reader())
+        {
+            reader.Send(codes.Select(code => "TCP_Received_DM_Code " + code).ToArray());
+            Reader.PumpUntil(() => { lock (heard) return heard.Count == codes.Length; });
+        }
+        Assert.Equal(codes, heard);
+    }
+
+    [Fact]
     public void DelegateAddedTwiceIsCalledTwiceAndNeedsTwoRemovals()
     {
         MVBarcodeDeviceControl control = Reader.CreateControl();

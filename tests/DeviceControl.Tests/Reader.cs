@@ -34,10 +34,17 @@ internal sealed class Reader : IDisposable
         this.output = new StreamWriter(this.client.GetStream()) { AutoFlush = true, NewLine = "\n" };
     }
 
-    /// <summary>The device control as the example makes it: by ProgId, events on this thread.</summary>
-    public static MVBarcodeDeviceControl CreateControl()
+    /// <summary>
+    /// The device control as the example makes it: by ProgId, events on this thread, or, with no
+    /// context on this thread as in a console program, on the reader's own thread.
+    /// </summary>
+    public static MVBarcodeDeviceControl CreateControl(bool onThisThread = true)
     {
         UseThisThread();
+        if (!onThisThread)
+        {
+            SynchronizationContext.SetSynchronizationContext(null);
+        }
         return (MVBarcodeDeviceControl)Interaction.CreateObject("MVBarcodeDeviceControl.Control.1");
     }
 
