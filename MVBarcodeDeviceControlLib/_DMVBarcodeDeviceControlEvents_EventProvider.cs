@@ -62,7 +62,7 @@ namespace MVBarcodeDeviceControlLib
             // failed lookup surfaces as an exception. In that case neither field below is assigned
             // and the provider stays uninitialised.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out point);
-            this.m_ConnectionPoint = (IConnectionPoint)point;
+            this.m_ConnectionPoint = point;
             // A fresh list each time Init runs, so helpers from an earlier connection-point
             // lifetime are never carried over.
             this.m_aEventSinkHelpers = new ArrayList();
@@ -81,8 +81,7 @@ namespace MVBarcodeDeviceControlLib
             {
                 // The connection point is created lazily on the first add, or again after the last
                 // remove released it.
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -121,8 +120,7 @@ namespace MVBarcodeDeviceControlLib
             {
                 // A null list means nothing is subscribed yet, or the last handler was already
                 // removed. Removal is then a no-op.
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     // Count is read before anything is removed. It is the list size at entry, not
                     // after RemoveAt.
@@ -133,8 +131,7 @@ namespace MVBarcodeDeviceControlLib
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
                         // The null check skips helpers created for other events, whose field for
                         // this event is unset.
-                        bool flag2 = sinkHelper.m_TCP_Received_DM_CodeDelegate != null && sinkHelper.m_TCP_Received_DM_CodeDelegate.Equals(TCP_Received_DM_CodeDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_TCP_Received_DM_CodeDelegate != null && sinkHelper.m_TCP_Received_DM_CodeDelegate.Equals(TCP_Received_DM_CodeDelegate))
                         {
                             // The helper leaves the list before Unadvise. If Unadvise throws, the
                             // list no longer refers to a connection the caller tried to end.
@@ -145,8 +142,7 @@ namespace MVBarcodeDeviceControlLib
                             // count > 1 means other helpers were still in the list on entry.
                             // Example: with 3 on entry, 2 remain after RemoveAt and the point
                             // stays live. With 1 on entry, none remain.
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -181,8 +177,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -208,21 +203,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_TCP_Client_ConnectedDelegate != null && sinkHelper.m_TCP_Client_ConnectedDelegate.Equals(TCP_Client_ConnectedDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_TCP_Client_ConnectedDelegate != null && sinkHelper.m_TCP_Client_ConnectedDelegate.Equals(TCP_Client_ConnectedDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -252,8 +244,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -278,21 +269,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_TCP_Client_DisconnectedDelegate != null && sinkHelper.m_TCP_Client_DisconnectedDelegate.Equals(TCP_Client_DisconnectedDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_TCP_Client_DisconnectedDelegate != null && sinkHelper.m_TCP_Client_DisconnectedDelegate.Equals(TCP_Client_DisconnectedDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -322,8 +310,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -349,21 +336,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_TCP_Received_Linear_CodeDelegate != null && sinkHelper.m_TCP_Received_Linear_CodeDelegate.Equals(TCP_Received_Linear_CodeDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_TCP_Received_Linear_CodeDelegate != null && sinkHelper.m_TCP_Received_Linear_CodeDelegate.Equals(TCP_Received_Linear_CodeDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -393,8 +377,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -419,21 +402,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Client_ConnectedDelegate != null && sinkHelper.m_COM_Client_ConnectedDelegate.Equals(COM_Client_ConnectedDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Client_ConnectedDelegate != null && sinkHelper.m_COM_Client_ConnectedDelegate.Equals(COM_Client_ConnectedDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -463,8 +443,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -489,21 +468,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Client_DisconnectedDelegate != null && sinkHelper.m_COM_Client_DisconnectedDelegate.Equals(COM_Client_DisconnectedDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Client_DisconnectedDelegate != null && sinkHelper.m_COM_Client_DisconnectedDelegate.Equals(COM_Client_DisconnectedDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -533,8 +509,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -559,21 +534,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Received_DM_CodeDelegate != null && sinkHelper.m_COM_Received_DM_CodeDelegate.Equals(COM_Received_DM_CodeDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Received_DM_CodeDelegate != null && sinkHelper.m_COM_Received_DM_CodeDelegate.Equals(COM_Received_DM_CodeDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -603,8 +575,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -630,21 +601,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Received_Linear_CodeDelegate != null && sinkHelper.m_COM_Received_Linear_CodeDelegate.Equals(COM_Received_Linear_CodeDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Received_Linear_CodeDelegate != null && sinkHelper.m_COM_Received_Linear_CodeDelegate.Equals(COM_Received_Linear_CodeDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -674,8 +642,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -701,21 +668,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Received_Device_InfoDelegate != null && sinkHelper.m_COM_Received_Device_InfoDelegate.Equals(COM_Received_Device_InfoDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Received_Device_InfoDelegate != null && sinkHelper.m_COM_Received_Device_InfoDelegate.Equals(COM_Received_Device_InfoDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -745,8 +709,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -772,21 +735,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Received_Debug_MessageDelegate != null && sinkHelper.m_COM_Received_Debug_MessageDelegate.Equals(COM_Received_Debug_MessageDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Received_Debug_MessageDelegate != null && sinkHelper.m_COM_Received_Debug_MessageDelegate.Equals(COM_Received_Debug_MessageDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -816,8 +776,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -843,21 +802,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Received_Result_MessageDelegate != null && sinkHelper.m_COM_Received_Result_MessageDelegate.Equals(COM_Received_Result_MessageDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Received_Result_MessageDelegate != null && sinkHelper.m_COM_Received_Result_MessageDelegate.Equals(COM_Received_Result_MessageDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -887,8 +843,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -914,21 +869,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_TCP_Received_Shutdown_NotificationDelegate != null && sinkHelper.m_TCP_Received_Shutdown_NotificationDelegate.Equals(TCP_Received_Shutdown_NotificationDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_TCP_Received_Shutdown_NotificationDelegate != null && sinkHelper.m_TCP_Received_Shutdown_NotificationDelegate.Equals(TCP_Received_Shutdown_NotificationDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -958,8 +910,7 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_ConnectionPoint == null;
-                if (flag)
+                if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
@@ -985,21 +936,18 @@ namespace MVBarcodeDeviceControlLib
             Monitor.Enter(this);
             try
             {
-                bool flag = this.m_aEventSinkHelpers != null;
-                if (flag)
+                if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
                     int num = 0;
                     while (num < count)
                     {
                         _DMVBarcodeDeviceControlEvents_SinkHelper sinkHelper = (_DMVBarcodeDeviceControlEvents_SinkHelper)this.m_aEventSinkHelpers[num];
-                        bool flag2 = sinkHelper.m_COM_Received_DeviceReady_NotificationDelegate != null && sinkHelper.m_COM_Received_DeviceReady_NotificationDelegate.Equals(COM_Received_DeviceReady_NotificationDelegate);
-                        if (flag2)
+                        if (sinkHelper.m_COM_Received_DeviceReady_NotificationDelegate != null && sinkHelper.m_COM_Received_DeviceReady_NotificationDelegate.Equals(COM_Received_DeviceReady_NotificationDelegate))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(num);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
-                            bool flag3 = count > 1;
-                            if (flag3)
+                            if (count > 1)
                             {
                                 break;
                             }
