@@ -36,28 +36,8 @@ namespace MVBarcodeDeviceControlLib
         private void Init()
         {
             IConnectionPoint point = null;
-            // This IID selects which outgoing interface of the control to connect to. The byte
-            // order follows the Guid(byte[]) constructor, and the array must hold exactly 16 bytes
-            // or that constructor throws.
-            Guid riid = new Guid(new byte[]
-            {
-                172,
-                183,
-                94,
-                143,
-                98,
-                84,
-                73,
-                76,
-                136,
-                14,
-                17,
-                113,
-                111,
-                137,
-                77,
-                225
-            });
+            // This IID selects which outgoing interface of the control to connect to.
+            Guid riid = typeof(_DMVBarcodeDeviceControlEvents).GUID;
             // The ComTypes declaration of FindConnectionPoint does not preserve the HRESULT, so a
             // failed lookup surfaces as an exception. In that case neither field below is assigned
             // and the provider stays uninitialised.
