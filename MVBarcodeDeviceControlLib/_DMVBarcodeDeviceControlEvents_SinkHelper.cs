@@ -46,75 +46,75 @@ namespace MVBarcodeDeviceControlLib {
         
         public _DMVBarcodeDeviceControlEvents_COM_Received_DeviceReady_NotificationEventHandler m_COM_Received_DeviceReady_NotificationDelegate;
         
-        public void TCP_Received_DM_Code(string a) {
+        public void TCP_Received_DM_Code(string Code) {
             // An event with no registered handler is dropped silently rather than throwing a
             // NullReferenceException back across the COM boundary. The field is read twice, so a
             // handler cleared on another thread between the check and the call could still end up
             // invoked as null.
-            if ((this.m_TCP_Received_DM_CodeDelegate != null)) {
+            if (this.m_TCP_Received_DM_CodeDelegate != null) {
                 // The code string is passed through unchanged; null or empty values reach the
                 // handler as they are.
-                this.m_TCP_Received_DM_CodeDelegate(a);
+                this.m_TCP_Received_DM_CodeDelegate(Code);
             }
         }
         
         public void TCP_Client_Connected() {
-            if ((this.m_TCP_Client_ConnectedDelegate != null)) {
+            if (this.m_TCP_Client_ConnectedDelegate != null) {
                 this.m_TCP_Client_ConnectedDelegate();
             }
         }
         
         public void TCP_Client_Disconnected() {
-            if ((this.m_TCP_Client_DisconnectedDelegate != null)) {
+            if (this.m_TCP_Client_DisconnectedDelegate != null) {
                 this.m_TCP_Client_DisconnectedDelegate();
             }
         }
         
-        public void TCP_Received_Linear_Code(string a) {
-            if ((this.m_TCP_Received_Linear_CodeDelegate != null)) {
-                this.m_TCP_Received_Linear_CodeDelegate(a);
+        public void TCP_Received_Linear_Code(string Code) {
+            if (this.m_TCP_Received_Linear_CodeDelegate != null) {
+                this.m_TCP_Received_Linear_CodeDelegate(Code);
             }
         }
         
         public void COM_Client_Connected() {
-            if ((this.m_COM_Client_ConnectedDelegate != null)) {
+            if (this.m_COM_Client_ConnectedDelegate != null) {
                 this.m_COM_Client_ConnectedDelegate();
             }
         }
         
         public void COM_Client_Disconnected() {
-            if ((this.m_COM_Client_DisconnectedDelegate != null)) {
+            if (this.m_COM_Client_DisconnectedDelegate != null) {
                 this.m_COM_Client_DisconnectedDelegate();
             }
         }
         
-        public void COM_Received_DM_Code(string a) {
-            if ((this.m_COM_Received_DM_CodeDelegate != null)) {
-                this.m_COM_Received_DM_CodeDelegate(a);
+        public void COM_Received_DM_Code(string Code) {
+            if (this.m_COM_Received_DM_CodeDelegate != null) {
+                this.m_COM_Received_DM_CodeDelegate(Code);
             }
         }
         
-        public void COM_Received_Linear_Code(string a) {
-            if ((this.m_COM_Received_Linear_CodeDelegate != null)) {
-                this.m_COM_Received_Linear_CodeDelegate(a);
+        public void COM_Received_Linear_Code(string Code) {
+            if (this.m_COM_Received_Linear_CodeDelegate != null) {
+                this.m_COM_Received_Linear_CodeDelegate(Code);
             }
         }
         
         public void COM_Received_Device_Info() {
-            if ((this.m_COM_Received_Device_InfoDelegate != null)) {
+            if (this.m_COM_Received_Device_InfoDelegate != null) {
                 this.m_COM_Received_Device_InfoDelegate();
             }
         }
         
-        public void COM_Received_Debug_Message(string a) {
-            if ((this.m_COM_Received_Debug_MessageDelegate != null)) {
-                this.m_COM_Received_Debug_MessageDelegate(a);
+        public void COM_Received_Debug_Message(string Message) {
+            if (this.m_COM_Received_Debug_MessageDelegate != null) {
+                this.m_COM_Received_Debug_MessageDelegate(Message);
             }
         }
         
-        public void COM_Received_Result_Message(string a) {
-            if ((this.m_COM_Received_Result_MessageDelegate != null)) {
-                this.m_COM_Received_Result_MessageDelegate(a);
+        public void COM_Received_Result_Message(string Result) {
+            if (this.m_COM_Received_Result_MessageDelegate != null) {
+                this.m_COM_Received_Result_MessageDelegate(Result);
             }
         }
         
@@ -123,13 +123,13 @@ namespace MVBarcodeDeviceControlLib {
         /// class reacts to it by itself.
         /// </summary>
         public void TCP_Received_Shutdown_Notification() {
-            if ((this.m_TCP_Received_Shutdown_NotificationDelegate != null)) {
+            if (this.m_TCP_Received_Shutdown_NotificationDelegate != null) {
                 this.m_TCP_Received_Shutdown_NotificationDelegate();
             }
         }
         
         public void COM_Received_DeviceReady_Notification() {
-            if ((this.m_COM_Received_DeviceReady_NotificationDelegate != null)) {
+            if (this.m_COM_Received_DeviceReady_NotificationDelegate != null) {
                 this.m_COM_Received_DeviceReady_NotificationDelegate();
             }
         }
